@@ -11,7 +11,7 @@ data=$(mktemp -d)
 chmod 777 "$data"
 "${as[@]}" "$pg/initdb" -A trust -U postgres -D "$data/pg" >/dev/null
 "${as[@]}" "$pg/pg_ctl" -D "$data/pg" -o "-p $PGPORT -k /tmp -c listen_addresses=''" -l "$data/pg.log" -w start >/dev/null
-trap '"${as[@]}" "$pg/pg_ctl" -D "$data/pg" -m fast stop >/dev/null; kill $(jobs -p) 2>/dev/null || true' EXIT
+trap '"${as[@]}" "$pg/pg_ctl" -D "$data/pg" -m fast stop >/dev/null; kill $(jobs -p) 2>/dev/null; rm -rf "$data"' EXIT
 psql -q -v ON_ERROR_STOP=1 -f db/schema.sql
 dotnet build Boersenabrechnung.slnx -v q -nologo
 dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll 14330 "Host=/tmp;Port=$PGPORT;Username=postgres" &
@@ -22,5 +22,5 @@ if [ "${1:-test}" = start ]; then
     psql -q -v ON_ERROR_STOP=1 -f example/data.sql
     "${x[@]}" mono example/bin/Debug/net48/Host.exe
 else
-    "${x[@]}" dotnet test tests --no-build
+    "${x[@]}" dotnet test tests --no-build --blame-hang-timeout 60s
 fi
