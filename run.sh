@@ -16,11 +16,11 @@ psql -q -v ON_ERROR_STOP=1 -f db/schema.sql
 dotnet build Boersenabrechnung.slnx -v q -nologo
 dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll 14330 "Host=/tmp;Port=$PGPORT;Username=postgres" &
 for i in $(seq 100); do (: </dev/tcp/127.0.0.1/14330) 2>/dev/null && break; sleep 0.2; done
-x=()
-[ -n "${DISPLAY:-}" ] || x=(xvfb-run -a)
 if [ "${1:-test}" = start ]; then
     psql -q -v ON_ERROR_STOP=1 -f example/data.sql
+    x=()
+    [ -n "${DISPLAY:-}" ] || x=(xvfb-run -a)
     "${x[@]}" mono example/bin/Debug/net48/Host.exe
 else
-    "${x[@]}" dotnet test tests --no-build --blame-hang-timeout 60s
+    xvfb-run -a dotnet test tests --no-build --blame-hang-timeout 60s
 fi
