@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 ' The document database: each member runs one stored procedure (db/schema.sql).
 Public Class DocumentDatabase
     Public Connectionstring As String = My.Settings.Connectionstring
-    Public dsdaten As New DataSet
+    Public dsdaten As DataSet
 
     Private Function Get_Data(ByVal procedure As String, ByVal ParamArray parameter() As Object) As DataTable
         Dim sqlcon As New SqlConnection(Connectionstring)
