@@ -12,7 +12,7 @@ Public Class Form1
             ' On an empty list this throws and is ignored. Otherwise it raises
             ' SelectedIndexChanged, which loads the first partner's tree.
             ListPartner.SelectedIndex = 0
-        Catch
+        Catch ex As ArgumentOutOfRangeException
         End Try
     End Sub
 
@@ -95,9 +95,8 @@ Public Class Form1
         GC.WaitForPendingFinalizers()
         GC.Collect()
         GC.WaitForPendingFinalizers()
-        ' The name is View_, then a 14-digit timestamp, then "_" and Dokumentname. Two opens of
-        ' the same name within one second get the same path.
-        Dim pfad As String = My.Settings.Temppath + "\View_" & Format(Now(), "yyyyMMddHHmmss") & "_" & C1Daten.Columns("Dokumentname").Value.ToString
+        ' The name is View_, then a timestamp to the millisecond, then "_" and Dokumentname.
+        Dim pfad As String = My.Settings.Temppath + "\View_" & Format(Now(), "yyyyMMddHHmmssfff") & "_" & C1Daten.Columns("Dokumentname").Value.ToString
         If Not db.Get_From_DB(dokumentid, pfad, "") Then
             MsgBox("Das Dokumente kann nicht geladen werden.", MsgBoxStyle.Exclamation)
             Exit Sub

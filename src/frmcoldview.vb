@@ -172,7 +172,7 @@ Public Class frmcoldview
             sqlcomd.Connection = sqlcon
             sqlcomd.Parameters.Add(New System.Data.SqlClient.SqlParameter("@dokumentid", SqlDbType.VarChar, STRING_BUFFER_LENGTH, ParameterDirection.Input, True, 10, 0, "", DataRowVersion.Proposed, Me.DokumentId))
             da.Fill(dt)
-            If Colddokumentid = "" Then
+            If Colddokumentid = "" AndAlso dt.Rows.Count > 0 Then
                 m_colddokumentid = dt.Rows(0).Item(1)
             Else
                 m_colddokumentid = Colddokumentid
@@ -226,7 +226,7 @@ Public Class frmcoldview
             Dim tmp = Shell(coldstarter + " /e " + Applikationsdaten.Rows(0).Item("coldgui") + " /S " + Applikationsdaten.Rows(0).Item("coldsystem") + " /U " + Applikationsdaten.Rows(0).Item("colduser") + " /P " + Applikationsdaten.Rows(0).Item("coldpassword") + " /f " + Me.m_coldfolder + " /d " + Me.m_colddokumentid + " /t " + Me.Erstellungsdatum, AppWinStyle.Hide)
 
         Catch ex As System.Exception
-
+            erg = False
         End Try
         Return erg
     End Function

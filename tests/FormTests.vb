@@ -140,6 +140,9 @@ Public Class FormTests
         Raise(plugin.C1Daten, "OnDoubleClick", EventArgs.Empty)
         Assert.Equal("/e gui /S sys /U user /P pw /f Archiv A /d ID2 /t", ViewerCall())
         Assert.Matches("^2\|Cold-Anzeige\|0\|2\|Alpha\|Abrechnung\|\d{4}-", Sql("SELECT * FROM dbo.journal"))
+        ' A viewer that can't be started with the application data is a document not found.
+        Globals.Applikationsdaten.Rows.Clear()
+        Assert.False(plugin.ShowColdDoc("2", plugin, "ID2"))
     End Sub
 
     <Fact>
@@ -147,6 +150,12 @@ Public Class FormTests
         Dim plugin = OpenDocuments(0)
         plugin.DokumentAnzeigenToolStripMenuItem.PerformClick()
         Assert.Equal("/e gui /S sys /U user /P pw /f WELVITIX Kundenoutput AGI-OMS für EDOKA User /d ID1 /t", ViewerCall())
+        ' Nor an archive id: the viewer is started in the default folder all the same.
+        File.Delete(ViewerLog)
+        plugin.ListPartner.SelectedIndex = 0
+        plugin.TreeStruktur.SelectedNode = plugin.TreeStruktur.Nodes(0).Nodes(0)
+        plugin.DokumentAnzeigenToolStripMenuItem.PerformClick()
+        Assert.Equal("/e gui /S sys /U user /P pw /f WELVITIX Kundenoutput AGI-OMS für EDOKA User /d /t", ViewerCall())
     End Sub
 
     <Fact>
@@ -155,7 +164,7 @@ Public Class FormTests
         ' Mono 6.8 can't open a data file through Process.Start, so the call after the write fails.
         Assert.Throws(Of ComponentModel.Win32Exception)(Sub() plugin.DokumentAnzeigenToolStripMenuItem.PerformClick())
         Dim written = Directory.GetFiles(Temp).Single()
-        Assert.Matches("/View_\d{14}_brief\.txt$", written)
+        Assert.Matches("/View_\d{17}_brief\.txt$", written)
         Assert.Equal(New Byte() {&H48, &H69}, File.ReadAllBytes(written))
     End Sub
 
