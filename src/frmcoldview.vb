@@ -230,7 +230,7 @@ Public Class frmcoldview
         End Try
         Return erg
     End Function
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmcoldview_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Get_Cold_Data_by_Dokumentid()
 
