@@ -223,7 +223,7 @@ Public Class frmcoldview
         'get document information to startup OLView
         Try
             Dim mycmd As String = coldstarter + " /e " + Applikationsdaten.Rows(0).Item("coldgui") + " /S " + Applikationsdaten.Rows(0).Item("coldsystem") + " /U " + Applikationsdaten.Rows(0).Item("colduser") + " /P " + Applikationsdaten.Rows(0).Item("coldpassword") + " /f " + Me.m_coldfolder + " /d " + Me.m_colddokumentid + " /t " + Me.Erstellungsdatum
-            Dim tmp = Shell(coldstarter + " /e " + Applikationsdaten.Rows(0).Item("coldgui") + " /S " + Applikationsdaten.Rows(0).Item("coldsystem") + " /U " + Applikationsdaten.Rows(0).Item("colduser") + " /P " + Applikationsdaten.Rows(0).Item("coldpassword") + " /f " + Me.m_coldfolder + " /d " + Me.m_colddokumentid + " /t " + Me.Erstellungsdatum, AppWinStyle.Hide)
+            Shell(mycmd, AppWinStyle.Hide)
 
         Catch ex As System.Exception
             erg = False
