@@ -386,7 +386,7 @@ Public Class frmcoldview
             Case ">="
                 result = 6
             Case "wie"
-                result = "11"
+                result = 11
             Case "nicht wie"
                 result = 12
             Case "nicht zwischen"
